@@ -207,7 +207,7 @@ Friend NotInheritable Class InstallationEngine
         Dim [partial] = target & ".partial"
         Directory.CreateDirectory(Path.GetDirectoryName(target))
         Report(progress, "Downloading CBMS", "Preparing secure file download...", 0, completed, total)
-        Using response = Await api.DownloadAsync(item.LeaseToken, ct).ConfigureAwait(False)
+        Using response = Await api.OpenFileAsync(item.Id, ct).ConfigureAwait(False)
             If response.StatusCode = CType(416, HttpStatusCode) OrElse (response.StatusCode <> HttpStatusCode.OK AndAlso response.StatusCode <> HttpStatusCode.PartialContent) Then
                 Throw New InstallerServiceException(CInt(response.StatusCode), "The file was changed by the server and must be reviewed before installation can continue.")
             End If
@@ -229,7 +229,7 @@ Friend NotInheritable Class InstallationEngine
                         ' inflated speeds.
                         Dim speed = CDbl(fileDone) / Math.Max(1.0R, started.Elapsed.TotalSeconds())
                         Dim remaining = If(speed > 0, (item.SizeBytes - fileDone) / speed, 0)
-                        Report(progress, "Downloading CBMS", "Downloading file " & fileNumber & " of " & fileCount & " - " & Path.GetFileName(target) & " - " & FormatSize(speed) & "/s - " & StatusText.FormatEta(remaining) & " remaining", Percent(fileDone, item.SizeBytes), completed + fileDone, total)
+                        Report(progress, "Downloading CBMS", "Downloading file " & fileNumber & " of " & fileCount & " - " & Path.GetFileName(target) & " - " & FormatSize(speed) & " - " & StatusText.FormatEta(remaining) & " remaining", Percent(fileDone, item.SizeBytes), completed + fileDone, total)
                     End If
                 Loop
                 ' Size is checked before the hash, so a short or long body fails with a clearer

@@ -14,7 +14,7 @@ Friend NotInheritable Class InstallerApiClient
     Implements IDisposable
 
     Private ReadOnly _http As HttpClient
-    Private ReadOnly _base As New Uri("https://installer.example/Installer/InstallerApi.ashx")
+    Private ReadOnly _base As New Uri(InstallerSettings.ApiUrl)
     Private _token As String = ""
 
     Public Sub New()

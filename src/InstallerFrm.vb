@@ -142,6 +142,16 @@ Public Class InstallerFrm
         End If
     End Sub
 
+    ''' <summary>
+    ''' The trimmed address from EmailText. The messages are shown on the status line.
+    ''' </summary>
+    Private Function ReadEmail() As String
+        Dim email = EmailText.Text.Trim()
+        If email.Length = 0 Then Throw New InvalidOperationException("Enter your email address.")
+        If Not System.Text.RegularExpressions.Regex.IsMatch(email, "\A[^@\s]+@[^@\s]+\.[^@\s]+\z") Then Throw New InvalidOperationException("Enter a valid email address.")
+        Return email
+    End Function
+
     Private Sub CodeText_KeyPress(sender As Object, e As KeyPressEventArgs) Handles CodeText.KeyPress
         If Not Char.IsControl(e.KeyChar) AndAlso (e.KeyChar < "0"c OrElse e.KeyChar > "9"c) Then e.Handled = True
     End Sub

@@ -25,4 +25,9 @@ Public NotInheritable Class ManifestFile
     ''' </summary>
     <DataMember(Name:="sizeBytes")>
     Public Property SizeBytes As Long
+
+    ''' <summary>
+    ''' State of this install run, not part of the JSON.
+    ''' </summary>
+    Public Property DownloadCompleted As Boolean
 End Class
