@@ -70,6 +70,9 @@ Public Class InstallerFrmTests
                 Assert.True(form.Page1.Visible)
                 form.NextButton.PerformClick()
                 Assert.True(form.Page2.Visible)
+                form.BackButton.PerformClick()
+                Assert.True(form.Page1.Visible)
+                form.NextButton.PerformClick()
                 form.EmailText.Text = "not an address"
                 form.SendCodeButton.PerformClick()
                 Assert.Equal("Enter a valid email address.", form.VerifyStatus.Text)
@@ -88,7 +91,7 @@ Public Class InstallerFrmTests
     End Sub
 
     <Fact>
-    Public Sub AWrongCodeKeepsNextDisabledUntilANewCodeIsSent()
+    Public Sub NextNeedsACurrentCodeForTheAddress()
         WithForm(
             Sub(form)
                 form.NextButton.PerformClick()
@@ -100,6 +103,9 @@ Public Class InstallerFrmTests
                 Assert.False(form.NextButton.Enabled)
                 SendCode(form, email)
                 Assert.True(form.NextButton.Enabled)
+                form.EmailText.Text = NewEmail()
+                Assert.False(form.NextButton.Enabled)
+                Assert.Equal("Send code", form.SendCodeButton.Text)
             End Sub)
     End Sub
 

@@ -8,13 +8,17 @@ Friend Module InstallerService
         Return "user-" & Guid.NewGuid().ToString("N").Substring(0, 12) & "@example.com"
     End Function
 
-    Public Function CodeFor(email As String) As String
+    ''' <summary>A file of the stand-in's folder, stubs/InstallerApi.</summary>
+    Public Function ServiceFile(name As String) As String
         Dim folder = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         While Not Directory.Exists(Path.Combine(folder.FullName, "stubs"))
             folder = folder.Parent
         End While
-        Dim outbox = Path.Combine(folder.FullName, "stubs", "InstallerApi", "outbox.txt")
-        Return File.ReadAllLines(outbox).Last(Function(line) line.StartsWith(email & " ")).Substring(email.Length + 1)
+        Return Path.Combine(folder.FullName, "stubs", "InstallerApi", name)
+    End Function
+
+    Public Function CodeFor(email As String) As String
+        Return File.ReadAllLines(ServiceFile("outbox.txt")).Last(Function(line) line.StartsWith(email & " ")).Substring(email.Length + 1)
     End Function
 
     Public Async Function VerifiedClientAsync() As Task(Of InstallerApiClient)
