@@ -314,11 +314,12 @@ Public Class InstallerFrm
     Private Sub InstallerFrm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If Not _busy Then Exit Sub
         ' The form stays open while busy. The first confirmed request cancels the operation, and
-        ' later close attempts are ignored until EndOperation closes the form.
+        ' later close attempts are ignored until EndOperation closes the form. If the operation
+        ' ended while the question was open, the confirmed close goes ahead at once.
         e.Cancel = True
         If _closeRequested Then Exit Sub
         If MessageBox.Show(Me, "Cancel the current operation and close setup?", Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-            _closeRequested = True : _operation?.Cancel()
+            _closeRequested = _busy : e.Cancel = _busy : _operation?.Cancel()
         End If
     End Sub
 

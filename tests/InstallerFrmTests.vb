@@ -123,6 +123,28 @@ Public Class InstallerFrmTests
     End Sub
 
     <Fact>
+    Public Sub ClosingAsksWhileBusyAndClosesOnceConfirmed()
+        WithForm(
+            Sub(form)
+                form.NextButton.PerformClick()
+                form.EmailText.Text = NewEmail()
+                form.SendCodeButton.PerformClick()
+                ' The code is sent while the question is open; Yes is answered after that.
+                Using answer As New Windows.Forms.Timer() With {.Interval = 20}
+                    AddHandler answer.Tick,
+                        Sub()
+                            If form.VerifyStatus.Text <> "Code sent. Check your inbox or junk folder." Then Exit Sub
+                            Dim question = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(open) open IsNot form)
+                            question?.Controls.OfType(Of Button)().First(Function(button) button.Text = "Yes").PerformClick()
+                        End Sub
+                    answer.Start()
+                    form.Close()
+                End Using
+                Assert.True(form.IsDisposed)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Async Function TheManifestNeedsAVerifiedClient() As Task
         Using api As New InstallerApiClient()
             Dim refused = Await Assert.ThrowsAsync(Of InstallerServiceException)(Function() api.GetManifestAsync(CancellationToken.None))
