@@ -197,8 +197,7 @@ Friend NotInheritable Class InstallationEngine
         Directory.CreateDirectory(root)
         Report(progress, "Finishing installation", "Creating shortcuts and saving installation details...", 99, total, total)
         ' ValidateManifest guarantees a matching non-empty entry, so First finds one.
-        Dim executable = SafeTarget(root, release.Files.First(Function(item) String.Equals(RelativePath(item), release.ExecutableName, StringComparison.OrdinalIgnoreCase)))
-        Return executable
+        Return SafeTarget(root, release.Files.First(Function(item) String.Equals(RelativePath(item), release.ExecutableName, StringComparison.OrdinalIgnoreCase)))
     End Function
 
     Private Shared Async Function DownloadAsync(api As InstallerApiClient, item As ManifestFile, target As String, completed As Long, total As Long, fileNumber As Integer, fileCount As Integer, progress As IProgress(Of InstallProgress), ct As CancellationToken) As Task

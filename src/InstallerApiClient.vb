@@ -22,11 +22,10 @@ Friend NotInheritable Class InstallerApiClient
         ' Redirects are not followed, so the bearer token is never resent to another location,
         ' and a 3xx fails the success check. Cookies are off, so requests carry no session
         ' state beyond the token.
-        Dim h = New HttpClient(New HttpClientHandler With {.AllowAutoRedirect = False, .UseCookies = False})
+        _http = New HttpClient(New HttpClientHandler With {.AllowAutoRedirect = False, .UseCookies = False})
         ' There is no client-wide timeout. Each call sets its own limit with a linked token:
         ' 65 seconds for JSON and 90 seconds for file headers.
-        h.Timeout = Timeout.InfiniteTimeSpan
-        _http = h
+        _http.Timeout = Timeout.InfiniteTimeSpan
         ' This applies only to fully buffered responses such as the JSON calls. Streamed file
         ' bodies are not limited by it.
         _http.MaxResponseContentBufferSize = 32L * 1024 * 1024  ' 32 MB installer response limit
@@ -75,8 +74,7 @@ Friend NotInheritable Class InstallerApiClient
 
     Private Shared Async Function DeserializeAsync(Of T As Class)(content As HttpContent, ct As CancellationToken) As Task(Of T)
         ct.ThrowIfCancellationRequested()
-        Dim bytes As Byte()
-        bytes = Await content.ReadAsByteArrayAsync().ConfigureAwait(False)
+        Dim bytes = Await content.ReadAsByteArrayAsync().ConfigureAwait(False)
         ct.ThrowIfCancellationRequested()
         ' This repeats the 32 MB client buffer limit, so parsing never sees a larger payload.
         If bytes.Length > 32 * 1024 * 1024 Then Throw New SerializationException("The installation service returned an oversized response.")
@@ -93,7 +91,6 @@ Friend NotInheritable Class InstallerApiClient
 
     ' Verification
     Public Async Function SendCodeAsync(email As String, ct As CancellationToken) As Task(Of String)
-        Dim challengeId As String
         Using m = NewRequest("send-code", HttpMethod.Post)
             m.Content = CreateJsonContent(New With {.email = email})
             Dim r = Await ReadJsonAsync(Of SendResult)(m, ct).ConfigureAwait(False)
@@ -101,9 +98,8 @@ Friend NotInheritable Class InstallerApiClient
             ' The old token is cleared only once a new challenge exists. A failed send leaves
             ' the current verification intact.
             ResetVerification()
-            challengeId = r.ChallengeId
+            Return r.ChallengeId
         End Using
-        Return challengeId
     End Function
 
     Public Async Function VerifyAsync(email As String, challenge As String, code As String, ct As CancellationToken) As Task
