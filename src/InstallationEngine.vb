@@ -207,8 +207,8 @@ Friend NotInheritable Class InstallationEngine
         Directory.CreateDirectory(Path.GetDirectoryName(target))
         Report(progress, "Downloading CBMS", "Preparing secure file download...", 0, completed, total)
         Using response = Await api.OpenFileAsync(item.Id, ct).ConfigureAwait(False)
-            If response.StatusCode = CType(416, HttpStatusCode) OrElse (response.StatusCode <> HttpStatusCode.OK AndAlso response.StatusCode <> HttpStatusCode.PartialContent) Then
-                Throw New InstallerServiceException(CInt(response.StatusCode), "The file was changed by the server and must be reviewed before installation can continue.")
+            If response.StatusCode = HttpStatusCode.RequestedRangeNotSatisfiable OrElse (response.StatusCode <> HttpStatusCode.OK AndAlso response.StatusCode <> HttpStatusCode.PartialContent) Then
+                Throw New InstallerServiceException(response.StatusCode, "The file was changed by the server and must be reviewed before installation can continue.")
             End If
             Using input = Await response.Content.ReadAsStreamAsync().ConfigureAwait(False),
                   output = New FileStream([partial], FileMode.Create, FileAccess.Write, FileShare.None),
