@@ -95,12 +95,12 @@ Friend NotInheritable Class InstallationEngine
     ''' Walks from the folder up to the drive root. Parts that don't exist yet are skipped.
     ''' </summary>
     Private Shared Sub RejectReparsePoints(pathValue As String)
-        Dim item As New DirectoryInfo(pathValue)
-        While item IsNot Nothing
-            If item.Exists AndAlso (item.Attributes And FileAttributes.ReparsePoint) <> 0 Then
+        Dim folder As New DirectoryInfo(pathValue)
+        While folder IsNot Nothing
+            If folder.Exists AndAlso (folder.Attributes And FileAttributes.ReparsePoint) <> 0 Then
                 Throw New IOException("Choose a folder that does not use a junction or symbolic link.")
             End If
-            item = item.Parent
+            folder = folder.Parent
         End While
     End Sub
 

@@ -1,7 +1,7 @@
 Imports System.Net
 
 ''' <summary>
-''' Carries the update service's HTTP status code alongside the error message.
+''' Carries the installer service's HTTP status code alongside the error message.
 ''' </summary>
 Friend NotInheritable Class InstallerServiceException
     Inherits Exception
